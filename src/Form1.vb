@@ -157,7 +157,7 @@ aa:
 
         End Try
 
-        MessageBox.Show(i.ToString & "件書き出し終了しました。" & vbCrLf & "書き出しファイル名：" & strdir & "sitemap.xml")
+        MessageBox.Show((i + 1).ToString & "件書き出し終了しました。" & vbCrLf & "書き出しファイル名：" & strdir & "sitemap.xml")
 
 
 
@@ -353,7 +353,7 @@ aa:
 
         End Try
 
-        MessageBox.Show(i.ToString & "件書き出し終了しました。" & vbCrLf & "書き出しファイル名：" & strdir & "sitemap.csv")
+        MessageBox.Show((i + 1).ToString & "件書き出し終了しました。" & vbCrLf & "書き出しファイル名：" & strdir & "sitemap.csv")
 
 
     End Sub
@@ -459,13 +459,13 @@ aa:
         Catch ex As Exception
 
         End Try
-        MessageBox.Show((i - 1).ToString & "件書き出し終了しました。" & vbCrLf & "書き出しファイル名：" & strdir & "sitemap.xml")
+        MessageBox.Show(i.ToString & "件書き出し終了しました。" & vbCrLf & "書き出しファイル名：" & strdir & "sitemap.xml")
 
 
     End Sub
 
 
-    Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
+    Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem7.Click, LinkLabel1.LinkClicked
         Try
             ' Process.Start opens the address in the default browser. If that fails, the address
             ' is shown so it can be opened by hand.
