@@ -50,6 +50,7 @@ Public Class Form1Tests
     Private Sub Answer(sender As Object, e As EventArgs)
         For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
             If Not TypeOf f Is Form1 AndAlso f.DialogResult = DialogResult.None Then
+                ' Mono's message box form keeps its text in this field.
                 Dim text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 shown.Add(f.Text & ":" & If(text Is Nothing, "", CStr(text.GetValue(f))))
                 f.DialogResult = reply
