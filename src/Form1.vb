@@ -114,7 +114,7 @@ Public Class Form1
 
 
                 objWriter.WriteLine("<url>")
-                objWriter.WriteLine("<loc>" & fileloc & "</loc>")
+                objWriter.WriteLine("<loc>" & System.Security.SecurityElement.Escape(fileloc) & "</loc>")
                 objWriter.WriteLine("<lastmod>" & lastdate & "</lastmod>")
                 objWriter.WriteLine("</url>")
                 Label5.Text = "書き出し中・・" & k.ToString & "/" & i.ToString
@@ -182,10 +182,11 @@ aa:
         table2.Columns.Add(column3)
         table2.Columns.Add(column4)
         Dim i2 As Integer = 0
+        Dim objReader As System.IO.StreamReader = Nothing
         Try
 
 
-            Dim objReader As New System.IO.StreamReader(strdir & "sitemap.csv", System.Text.Encoding.UTF8)
+            objReader = New System.IO.StreamReader(strdir & "sitemap.csv", System.Text.Encoding.Default)
 
             '【読み込み】ファイルを１行ずつ読み込み、mydatだテーブルに保存
             Do While objReader.Peek() >= 0
@@ -218,6 +219,7 @@ aa:
             ' Any failure, whether a missing file or a line with fewer than four fields, sets i2 =
             ' 1. Rows already read are then ignored, and every page gets "monthly" and "0.5".
             i2 = 1
+            If Not objReader Is Nothing Then objReader.Close()
         End Try
         Dim dtView2 As New DataView(table2)
         '===ビューをソート
@@ -305,12 +307,14 @@ aa:
 
                 If i2 = 0 Then
                     ' Find searches the "col" sort key set at 212 and needs an exact match with
-                    ' the mapped URL. On -1, chdate and chfreq keep the previous page's values, or
-                    ' stay Nothing for the first page.
+                    ' the mapped URL. A page not found gets "monthly" and "0.5".
                     pp = dtView2.Find(fileloc)
                     If pp >= 0 Then
                         chdate = CStr(dtView2(pp).Item(2))
                         chfreq = CStr(dtView2(pp).Item(3))
+                    Else
+                        chdate = "monthly"
+                        chfreq = "0.5"
                     End If
                 Else
                     chdate = "monthly"
@@ -329,7 +333,8 @@ aa:
             objWriter.Close()
 
         Catch ex As Exception
-
+            MessageBox.Show("ファイルの書き出しに失敗しました。")
+            Exit Sub
         End Try
         Try
             GoTo aa
@@ -403,15 +408,16 @@ aa:
         '=========================================================
 
 
+        Dim objWriter As System.IO.StreamWriter = Nothing
+        Dim rrr As System.IO.StreamReader = Nothing
         Try
 
-            Dim objWriter As New System.IO.StreamWriter(strdir & "sitemap.xml", False, System.Text.Encoding.UTF8)
+            objWriter = New System.IO.StreamWriter(strdir & "sitemap.xml", False, System.Text.Encoding.UTF8)
             objWriter.WriteLine("<?xml version=" & Chr(&H22) & "1.0" & Chr(&H22) & " encoding=" & Chr(&H22) & "UTF-8" & Chr(&H22) & "?>")
             objWriter.WriteLine("<urlset xmlns=" & Chr(&H22) & "http://www.google.com/schemas/sitemap/0.9" & Chr(&H22) & ">")
 
 
             '【書き込み】ファイルへ書き込み
-            Dim rrr As System.IO.StreamReader
             rrr = New System.IO.StreamReader(strdir & "sitemap.csv", System.Text.Encoding.Default)
             Do While rrr.Peek() >= 0
 
@@ -427,10 +433,10 @@ aa:
 
 
                     objWriter.WriteLine("<url>")
-                    objWriter.WriteLine("<loc>" & ppp(0).ToString & "</loc>")
-                    objWriter.WriteLine("<lastmod>" & sss & "</lastmod>")
-                    objWriter.WriteLine("<changefreq>" & ppp(2).ToString & "</changefreq>")
-                    objWriter.WriteLine("<priority>" & ppp(3).ToString & "</priority>")
+                    objWriter.WriteLine("<loc>" & System.Security.SecurityElement.Escape(ppp(0).ToString) & "</loc>")
+                    objWriter.WriteLine("<lastmod>" & System.Security.SecurityElement.Escape(sss) & "</lastmod>")
+                    objWriter.WriteLine("<changefreq>" & System.Security.SecurityElement.Escape(ppp(2).ToString) & "</changefreq>")
+                    objWriter.WriteLine("<priority>" & System.Security.SecurityElement.Escape(ppp(3).ToString) & "</priority>")
                     objWriter.WriteLine("</url>")
                     i = i + 1
                 End If
@@ -446,6 +452,8 @@ aa:
 
             objWriter.Close()
         Catch ex As Exception
+            If Not rrr Is Nothing Then rrr.Close()
+            If Not objWriter Is Nothing Then objWriter.Close()
             MessageBox.Show("sitemap.xml書き出しエラーです")
             Exit Sub
         End Try
@@ -522,12 +530,9 @@ aa:
                 Dim flg As Integer = 0
                 Dim ii As Integer
                 For ii = 0 To ss.Length - 1
-                    ' The extension test looks for "." plus the extension anywhere in the full
-                    ' path, ignoring case, so "htm" also matches "a.html", "a.htm.bak" and every
-                    ' file under a folder named "x.htm". An empty entry such as the one left by
-                    ' "html," matches any path containing a dot.
-                    flg = InStr(1, filepath, "." & ss(ii).ToString, CompareMethod.Text)
-                    If flg > 0 Then
+                    ' The file's own extension must equal "." plus a listed extension, ignoring case.
+                    If StrComp(file.Extension, "." & ss(ii).ToString, CompareMethod.Text) = 0 Then
+                        flg = 1
                         Exit For
                     End If
                 Next

@@ -60,7 +60,7 @@ Public Class Form1Tests
 
     Private Sub MakeSite()
         Directory.CreateDirectory(Path.Combine(siteDir, "sub"))
-        Dim files = {"index.html", "sub/page.htm", "doc.pdf", "note.txt"}
+        Dim files = {"index.html", "sub/q&a.htm", "doc.pdf", "note.txt"}
         For n = 0 To files.Length - 1
             Dim f = Path.Combine(siteDir, files(n))
             File.WriteAllText(f, "x")
@@ -69,7 +69,7 @@ Public Class Form1Tests
         frm.Show()
         Box("TextBox1").Text = siteDir
         Box("TextBox2").Text = "http://www.example.com/"
-        Box("TextBox3").Text = "htm,pdf"
+        Box("TextBox3").Text = "html,htm,pdf"
     End Sub
 
     Private Function Written(name As String) As String
@@ -101,11 +101,11 @@ Public Class Form1Tests
         Assert.Equal("<?xml version=""1.0"" encoding=""UTF-8""?>" & nl &
                      "<urlset xmlns=""http://www.google.com/schemas/sitemap/0.9"">" & nl &
                      "<url>" & nl & "<loc>http://www.example.com/doc.pdf</loc>" & nl & "<lastmod>2026-03-12</lastmod>" & nl & "</url>" & nl &
-                     "<url>" & nl & "<loc>http://www.example.com/sub/page.htm</loc>" & nl & "<lastmod>2026-03-11</lastmod>" & nl & "</url>" & nl &
+                     "<url>" & nl & "<loc>http://www.example.com/sub/q&amp;a.htm</loc>" & nl & "<lastmod>2026-03-11</lastmod>" & nl & "</url>" & nl &
                      "<url>" & nl & "<loc>http://www.example.com/index.html</loc>" & nl & "<lastmod>2026-03-10</lastmod>" & nl & "</url>" & nl &
                      "</urlset>" & nl, Written("sitemap.xml"))
         Assert.Equal("<folder>" & siteDir & "</folder>" & nl & "<website>http://www.example.com/</website>" & nl &
-                     "<extension>htm,pdf</extension>" & nl, Written("config.txt"))
+                     "<extension>html,htm,pdf</extension>" & nl, Written("config.txt"))
         Assert.StartsWith(":3件書き出し終了しました。", shown.Last())
     End Sub
 
@@ -124,22 +124,36 @@ Public Class Form1Tests
         Click(1, 0)
         Dim first = "loc,lastmod,changefreq,priority" & nl &
                     "http://www.example.com/doc.pdf,2026-03-12,monthly,0.5" & nl &
-                    "http://www.example.com/sub/page.htm,2026-03-11,monthly,0.5" & nl &
+                    "http://www.example.com/sub/q&a.htm,2026-03-11,monthly,0.5" & nl &
                     "http://www.example.com/index.html,2026-03-10,monthly,0.5" & nl
         Assert.Equal(first, Written("sitemap.csv"))
         Assert.StartsWith(":3件書き出し終了しました。", shown.Last())
-        File.WriteAllText(Path.Combine(dir, "sitemap.csv"), first.Replace("page.htm,2026-03-11,monthly,0.5", "page.htm,2026-03-11,daily,1.0"))
+        ' Pages missing from the earlier file get the defaults, not the row before them.
+        File.WriteAllText(Path.Combine(dir, "sitemap.csv"), "loc,lastmod,changefreq,priority" & nl &
+                          "http://www.example.com/sub/q&a.htm,2026-03-11,daily,1.0" & nl)
         Click(1, 0)
-        Assert.Contains("http://www.example.com/sub/page.htm,2026-03-11,daily,1.0" & nl, Written("sitemap.csv"))
+        Assert.Equal(first.Replace("q&a.htm,2026-03-11,monthly,0.5", "q&a.htm,2026-03-11,daily,1.0"), Written("sitemap.csv"))
+    End Sub
+
+    <Fact>
+    Public Sub CsvRewritesAfterShortLineAndReportsFailedWrite()
+        MakeSite()
+        File.WriteAllText(Path.Combine(dir, "sitemap.csv"), "loc,lastmod,changefreq,priority" & nl & "http://www.example.com/index.html" & nl)
+        Click(1, 0)
+        Assert.Contains("http://www.example.com/index.html,2026-03-10,monthly,0.5" & nl, Written("sitemap.csv"))
+        Using File.Open(Path.Combine(dir, "sitemap.csv"), FileMode.Open, FileAccess.Read, FileShare.None)
+            Click(1, 0)
+        End Using
+        Assert.Equal(":ファイルの書き出しに失敗しました。", shown.Last())
     End Sub
 
     <Fact>
     Public Sub XmlFromCsvCarriesFrequencyAndPriority()
         MakeSite()
         File.WriteAllText(Path.Combine(dir, "sitemap.csv"), "loc,lastmod,changefreq,priority" & nl &
-                          "http://www.example.com/a.htm,2026/01/02,weekly,0.8" & nl)
+                          "http://www.example.com/q&a.htm,2026/01/02,weekly,0.8" & nl)
         Click(1, 1)
-        Assert.Contains("<url>" & nl & "<loc>http://www.example.com/a.htm</loc>" & nl & "<lastmod>2026-01-02</lastmod>" & nl &
+        Assert.Contains("<url>" & nl & "<loc>http://www.example.com/q&amp;a.htm</loc>" & nl & "<lastmod>2026-01-02</lastmod>" & nl &
                         "<changefreq>weekly</changefreq>" & nl & "<priority>0.8</priority>" & nl & "</url>" & nl & "</urlset>", Written("sitemap.xml"))
         Assert.StartsWith(":1件書き出し終了しました。", shown.Last())
     End Sub
