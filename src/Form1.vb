@@ -92,7 +92,7 @@ Public Class Form1
 
         Try
 
-            ' False overwrites any existing sitemap.xml. That is why the user confirms at 47.
+            ' False overwrites any existing sitemap.xml. That is why the user confirms first.
             Dim objWriter As New System.IO.StreamWriter(strdir & "sitemap.xml", False, System.Text.Encoding.UTF8)
             objWriter.WriteLine("<?xml version=" & Chr(&H22) & "1.0" & Chr(&H22) & " encoding=" & Chr(&H22) & "UTF-8" & Chr(&H22) & "?>")
             objWriter.WriteLine("<urlset xmlns=" & Chr(&H22) & "http://www.google.com/schemas/sitemap/0.9" & Chr(&H22) & ">")
@@ -306,7 +306,7 @@ aa:
 
 
                 If i2 = 0 Then
-                    ' Find searches the "col" sort key set at 212 and needs an exact match with
+                    ' Find searches the "col" sort key set on dtView2 and needs an exact match with
                     ' the mapped URL. A page not found gets "monthly" and "0.5".
                     pp = dtView2.Find(fileloc)
                     If pp >= 0 Then
@@ -321,7 +321,7 @@ aa:
                     chfreq = "0.5"
                 End If
                 ' Fields are joined with commas and no quoting. The column order matches the
-                ' header at 280: chdate goes under changefreq and chfreq under priority.
+                ' header: chdate goes under changefreq and chfreq under priority.
                 objWriter.WriteLine(fileloc & "," & lastdate & "," & chdate & "," & chfreq)
 
                 Label5.Text = "書き出し中・・" & k.ToString & "/" & i.ToString
@@ -493,8 +493,8 @@ aa:
         If fd.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             tmpstr = fd.SelectedPath
         Else
-            ' A cancelled dialog returns Nothing, which leaves TextBox1 empty so the check at 28
-            ' blocks a run.
+            ' A cancelled dialog returns Nothing, which leaves TextBox1 empty so the check for an
+            ' empty folder blocks a run.
             Exit Function
         End If
 
