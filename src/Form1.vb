@@ -249,7 +249,7 @@ aa:
         Dim folder, site As String
 
 
-        Dim chdate, chfreq As String
+        Dim changefreq, priority As String
 
         Try
             folder = Replace(TextBox1.Text, "\", "/")
@@ -310,19 +310,18 @@ aa:
                     ' the mapped URL. A page not found gets "monthly" and "0.5".
                     pp = dtView2.Find(fileloc)
                     If pp >= 0 Then
-                        chdate = CStr(dtView2(pp).Item(2))
-                        chfreq = CStr(dtView2(pp).Item(3))
+                        changefreq = CStr(dtView2(pp).Item(2))
+                        priority = CStr(dtView2(pp).Item(3))
                     Else
-                        chdate = "monthly"
-                        chfreq = "0.5"
+                        changefreq = "monthly"
+                        priority = "0.5"
                     End If
                 Else
-                    chdate = "monthly"
-                    chfreq = "0.5"
+                    changefreq = "monthly"
+                    priority = "0.5"
                 End If
-                ' Fields are joined with commas and no quoting. The column order matches the
-                ' header: chdate goes under changefreq and chfreq under priority.
-                objWriter.WriteLine(fileloc & "," & lastdate & "," & chdate & "," & chfreq)
+                ' Fields are joined with commas and no quoting, in the order of the header.
+                objWriter.WriteLine(fileloc & "," & lastdate & "," & changefreq & "," & priority)
 
                 Label5.Text = "書き出し中・・" & k.ToString & "/" & i.ToString
                 Application.DoEvents()
