@@ -169,13 +169,13 @@ aa:
         '======================================================
         '=====既存のSITEMAPcsv情報を取得
         Dim table2 As New Data.DataTable("temp10")
-        Dim column As New Data.DataColumn("col")
+        Dim column As New Data.DataColumn("loc")
         column.DataType = System.Type.GetType("System.String")
         Dim column2 As New Data.DataColumn("lastmod")
         column2.DataType = System.Type.GetType("System.String")
-        Dim column3 As New Data.DataColumn("fff")
+        Dim column3 As New Data.DataColumn("changefreq")
         column3.DataType = System.Type.GetType("System.String")
-        Dim column4 As New Data.DataColumn("zzz")
+        Dim column4 As New Data.DataColumn("priority")
         column4.DataType = System.Type.GetType("System.String")
         table2.Columns.Add(column)
         table2.Columns.Add(column2)
@@ -204,10 +204,10 @@ aa:
 
 
                     Dim r As DataRow = table2.NewRow
-                    r.Item("col") = ppp(0).ToString
+                    r.Item("loc") = ppp(0).ToString
                     r.Item("lastmod") = ppp(1).ToString
-                    r.Item("fff") = ppp(2).ToString
-                    r.Item("zzz") = ppp(3).ToString
+                    r.Item("changefreq") = ppp(2).ToString
+                    r.Item("priority") = ppp(3).ToString
                     table2.Rows.Add(r)
                     table2.AcceptChanges()
                 End If
@@ -223,7 +223,7 @@ aa:
         End Try
         Dim dtView2 As New DataView(table2)
         '===ビューをソート
-        dtView2.Sort = "col"
+        dtView2.Sort = "loc"
 
         If TextBox1.Text = "" Then
             MessageBox.Show("対象フォルダーを選択してから実行してください。")
@@ -306,7 +306,7 @@ aa:
 
 
                 If i2 = 0 Then
-                    ' Find searches the "col" sort key set on dtView2 and needs an exact match with
+                    ' Find searches the "loc" sort key set on dtView2 and needs an exact match with
                     ' the mapped URL. A page not found gets "monthly" and "0.5".
                     pp = dtView2.Find(fileloc)
                     If pp >= 0 Then
