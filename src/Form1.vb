@@ -193,21 +193,19 @@ aa:
 
 
                 Dim line As String = objReader.ReadLine()
-                Dim ppp() As String
-                ppp = line.Split(sc)
-                Dim sss As String
-                sss = Replace(ppp(1).ToString, "/", "-")
+                Dim fields() As String
+                fields = line.Split(sc)
 
                 ' The header row, whose first field is "loc", is skipped. Each other line must
                 ' have four fields or the read stops.
-                If ppp(0).ToString <> "loc" Then
+                If fields(0) <> "loc" Then
 
 
                     Dim r As DataRow = table2.NewRow
-                    r.Item("loc") = ppp(0).ToString
-                    r.Item("lastmod") = ppp(1).ToString
-                    r.Item("changefreq") = ppp(2).ToString
-                    r.Item("priority") = ppp(3).ToString
+                    r.Item("loc") = fields(0)
+                    r.Item("lastmod") = fields(1)
+                    r.Item("changefreq") = fields(2)
+                    r.Item("priority") = fields(3)
                     table2.Rows.Add(r)
                     table2.AcceptChanges()
                 End If
@@ -422,24 +420,24 @@ aa:
 
 
                 Dim line As String = rrr.ReadLine()
-                Dim ppp() As String
-                ppp = line.Split(sc)
-                Dim sss As String
-                sss = Replace(ppp(1).ToString, "/", "-")
+                Dim fields() As String
+                fields = line.Split(sc)
+                Dim lastmod As String
+                lastmod = Replace(fields(1), "/", "-")
                 ' Only the header row is skipped. Lines are written as read, so CSV edits carry
                 ' straight into the XML.
-                If ppp(0).ToString <> "loc" Then
+                If fields(0) <> "loc" Then
 
 
                     objWriter.WriteLine("<url>")
-                    objWriter.WriteLine("<loc>" & System.Security.SecurityElement.Escape(ppp(0).ToString) & "</loc>")
-                    objWriter.WriteLine("<lastmod>" & System.Security.SecurityElement.Escape(sss) & "</lastmod>")
-                    objWriter.WriteLine("<changefreq>" & System.Security.SecurityElement.Escape(ppp(2).ToString) & "</changefreq>")
-                    objWriter.WriteLine("<priority>" & System.Security.SecurityElement.Escape(ppp(3).ToString) & "</priority>")
+                    objWriter.WriteLine("<loc>" & System.Security.SecurityElement.Escape(fields(0)) & "</loc>")
+                    objWriter.WriteLine("<lastmod>" & System.Security.SecurityElement.Escape(lastmod) & "</lastmod>")
+                    objWriter.WriteLine("<changefreq>" & System.Security.SecurityElement.Escape(fields(2)) & "</changefreq>")
+                    objWriter.WriteLine("<priority>" & System.Security.SecurityElement.Escape(fields(3)) & "</priority>")
                     objWriter.WriteLine("</url>")
                     i = i + 1
                 End If
-                Label5.Text = "書き出し中・・" & ppp(0).ToString
+                Label5.Text = "書き出し中・・" & fields(0)
                 Application.DoEvents()
 
 
