@@ -406,7 +406,7 @@ aa:
 
 
         Dim objWriter As System.IO.StreamWriter = Nothing
-        Dim rrr As System.IO.StreamReader = Nothing
+        Dim objReader As System.IO.StreamReader = Nothing
         Try
 
             objWriter = New System.IO.StreamWriter(strdir & "sitemap.xml", False, System.Text.Encoding.UTF8)
@@ -415,11 +415,11 @@ aa:
 
 
             '【書き込み】ファイルへ書き込み
-            rrr = New System.IO.StreamReader(strdir & "sitemap.csv", System.Text.Encoding.Default)
-            Do While rrr.Peek() >= 0
+            objReader = New System.IO.StreamReader(strdir & "sitemap.csv", System.Text.Encoding.Default)
+            Do While objReader.Peek() >= 0
 
 
-                Dim line As String = rrr.ReadLine()
+                Dim line As String = objReader.ReadLine()
                 Dim fields() As String
                 fields = line.Split(sc)
                 Dim lastmod As String
@@ -443,13 +443,13 @@ aa:
 
             Loop
 
-            rrr.Close()
+            objReader.Close()
 
             objWriter.WriteLine("</urlset>")
 
             objWriter.Close()
         Catch ex As Exception
-            If Not rrr Is Nothing Then rrr.Close()
+            If Not objReader Is Nothing Then objReader.Close()
             If Not objWriter Is Nothing Then objWriter.Close()
             MessageBox.Show("sitemap.xml書き出しエラーです")
             Exit Sub
@@ -554,12 +554,12 @@ aa:
 
         Try
             If IO.File.Exists(strdir & "config.txt") Then
-                Dim rrr As System.IO.StreamReader
+                Dim objReader As System.IO.StreamReader
 
-                rrr = New System.IO.StreamReader(strdir & "config.txt", System.Text.Encoding.Default)
+                objReader = New System.IO.StreamReader(strdir & "config.txt", System.Text.Encoding.Default)
                 Dim strread As String
-                strread = rrr.ReadToEnd
-                rrr.Close()
+                strread = objReader.ReadToEnd
+                objReader.Close()
                 TextBox1.Text = gettag(strread, "folder")
                 TextBox2.Text = gettag(strread, "website")
                 TextBox3.Text = gettag(strread, "extension")
@@ -571,7 +571,6 @@ aa:
 
     Public Function gettag(ByVal strtemp As String, ByVal strword As String) As String
         Try
-            Dim tmpgettag As String
             Dim intpoint1, intpoint2 As Integer
             Dim tmpword1, tmpword2 As String
 
