@@ -582,8 +582,7 @@ aa:
             ' Example: with "<folder>C:\s</folder>", intpoint1 = 1 and intpoint2 = 13, so Mid(s,
             ' 9, 13 - 1 - 8) gives "C:\s". If a tag is missing, InStr returns 0, the length goes
             ' negative, Mid throws, and the field loads as "ERR".
-            tmpgettag = Mid(strtemp, intpoint1 + tmpword1.Length, intpoint2 - intpoint1 - tmpword1.Length)
-            gettag = tmpgettag
+            gettag = Mid(strtemp, intpoint1 + tmpword1.Length, intpoint2 - intpoint1 - tmpword1.Length)
         Catch ex As Exception
             gettag = "ERR"
         End Try
