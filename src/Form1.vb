@@ -528,7 +528,7 @@ aa:
                 Dim ii As Integer
                 For ii = 0 To ss.Length - 1
                     ' The file's own extension must equal "." plus a listed extension, ignoring case.
-                    If StrComp(file.Extension, "." & ss(ii).ToString, CompareMethod.Text) = 0 Then
+                    If StrComp(file.Extension, "." & ss(ii), CompareMethod.Text) = 0 Then
                         flg = 1
                         Exit For
                     End If
